@@ -326,6 +326,7 @@ Partial Class Form1
         '
         'Form1
         '
+        Me.AutoScale = False
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.ClientSize = New System.Drawing.Size(506, 528)
         Me.ControlBox = False

@@ -18,6 +18,9 @@ Public Class form2
     End Sub
 
     Private Sub form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Mono sizes the window before the frame is known, which hides the bottom row; the
+        ' designed client size is set again once the window exists.
+        Me.ClientSize = New Size(698, 400)
         Dim State As Boolean = False
         LBL_Donate.ForeColor = Color.Red
 
