@@ -6,19 +6,14 @@ Namespace SHDocVw
     Public Class InternetExplorer
 
         Private address As String
-        Private shown As Boolean
 
         Public Sub Navigate(ByVal url As String)
             address = url
         End Sub
 
-        Public Property Visible As Boolean
-            Get
-                Return shown
-            End Get
+        Public WriteOnly Property Visible As Boolean
             Set(ByVal value As Boolean)
-                shown = value
-                If shown AndAlso address <> "" Then
+                If value AndAlso address <> "" Then
                     Dim start As New Diagnostics.ProcessStartInfo("xdg-open", """" & address & """")
                     start.UseShellExecute = False
                     Diagnostics.Process.Start(start)
