@@ -73,10 +73,7 @@ Public Class User
     ''' "No", "OK"); returns the texts of the message boxes in the order shown.
     ''' </summary>
     Public Function Click(ByVal button As Button, ParamArray answers As String()) As List(Of String)
-        Return Answer(Press(button), answers)
-    End Function
-
-    Public Shared Function Answer(ByVal clicked As Tasks.Task, ParamArray answers As String()) As List(Of String)
+        Dim clicked = Press(button)
         Dim shown As New List(Of String)
         Do Until clicked.IsCompleted
             Dim box = Open(Of Form)("MessageBoxForm")
