@@ -66,10 +66,11 @@ Public Class Form1
             NewChildFodlerNode = TreeView1.Nodes.Add(RootNodeRealPath)
         Else
             objFolder = objFSO.GetFolder(StrStartDir)
-            ' RootNodeRealPath becomes the parent of the searched folder: the folder name is
-            ' removed from the path and the root node is labelled with that name. Example:
-            ' 'C:\Docs\Photos' gives 'C:\Docs\' and a root node 'Photos'.
-            RootNodeRealPath = Replace(StrStartDir, objFolder.name, "", 1, -1, CompareMethod.Text)
+            ' RootNodeRealPath becomes the parent of the searched folder: the folder name, its last
+            ' occurrence in the path, is removed and the root node is labelled with that name.
+            ' Example: 'C:\Docs\Photos' gives 'C:\Docs\' and a root node 'Photos'. The texts are
+            ' reversed so that Replace's first occurrence is that last one.
+            RootNodeRealPath = StrReverse(Replace(StrReverse(StrStartDir), StrReverse(objFolder.name), "", 1, 1, CompareMethod.Text))
             NewChildFodlerNode = TreeView1.Nodes.Add(objFolder.name)
         End If
         ' ImageIndex encodes the node kind: 0 root, 1 folder, 2 file (3 while a file is selected).

@@ -31,6 +31,11 @@ Public Class RenameTests
             UseMode(user, "b")
             Assert.Equal({"Are you sure you want to rename 'Aa_a.txt' to 'ba_a.txt' ?"}, user.Click(user.Main.Btn_Replace, "Yes"))
             Assert.Equal({"ba_a.txt"}, User.NamesIn(folder))
+            ' The searched folder's name, ffr, also stands in its parent's name.
+            Dim nested = User.MakeFolder("ffr/", "ffr/a.txt") & "/ffr"
+            user.Find(nested, "a")
+            Assert.Equal({"Are you sure you want to rename 'a.txt' to 'b.txt' ?"}, user.Click(user.Main.Btn_Replace, "Yes"))
+            Assert.Equal({"b.txt"}, User.NamesIn(nested))
         End Using
     End Sub
 
