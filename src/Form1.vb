@@ -610,10 +610,10 @@ L1:
             Dim strOriginalNodeName = TreeView1.SelectedNode.Text
 
             Dim RtnValue As Boolean
-            ' The last four characters are taken as the extension. Example: 'report.txt' with
-            ' '_v2' becomes 'report_v2.txt'.
-            Dim strOriginalNodeNameWithoutExtension As String = Microsoft.VisualBasic.Left(TreeView1.SelectedNode.Text, Microsoft.VisualBasic.Len(TreeView1.SelectedNode.Text) - 4)
-            strOriginalExtension = Microsoft.VisualBasic.Right(TreeView1.SelectedNode.Text, 4)
+            ' The text from the last '.' on is taken as the extension; a name without one gets the
+            ' text at its end. Example: 'report.txt' with '_v2' becomes 'report_v2.txt'.
+            Dim strOriginalNodeNameWithoutExtension As String = System.IO.Path.GetFileNameWithoutExtension(TreeView1.SelectedNode.Text)
+            strOriginalExtension = System.IO.Path.GetExtension(TreeView1.SelectedNode.Text)
 
             If InStr(strOriginalNodeName, Combo_Find.Text, SrchType) = 0 Then
                 MsgBox("Selected file does not contain the search string - please select another file!", MsgBoxStyle.Exclamation, "Invalid file selected!")
@@ -678,9 +678,9 @@ L2:
                     strOriginalFilePath = RootNodeRealPath & Microsoft.VisualBasic.Right(TreeView1.SelectedNode.FullPath, Microsoft.VisualBasic.Len(TreeView1.SelectedNode.FullPath) - 4)
                 End If
                 strOriginalNodeName = TreeView1.SelectedNode.Text
-                ' Same four-character split as AppendSingle.
-                strOriginalNodeNameWithoutExtension = Microsoft.VisualBasic.Left(TreeView1.SelectedNode.Text, Microsoft.VisualBasic.Len(TreeView1.SelectedNode.Text) - 4)
-                strOriginalExtension = Microsoft.VisualBasic.Right(TreeView1.SelectedNode.Text, 4)
+                ' Same split at the extension as AppendSingle.
+                strOriginalNodeNameWithoutExtension = System.IO.Path.GetFileNameWithoutExtension(TreeView1.SelectedNode.Text)
+                strOriginalExtension = System.IO.Path.GetExtension(TreeView1.SelectedNode.Text)
 
                 strNewFileName = strOriginalNodeNameWithoutExtension & Combo_Replace.Text & strOriginalExtension
 

@@ -117,25 +117,27 @@ Public Class RenameTests
 
     <Fact>
     Public Sub AppendPutsTheTextBeforeTheExtensionAfterConfirmation()
-        Dim folder = User.MakeFolder("report.txt")
+        Dim folder = User.MakeFolder("rep", "report.html", "report.txt")
         Using user As New User()
             user.Find(folder, "rep")
             UseMode(user, "_v2", prefixAppend:=True)
+            Assert.Equal({"Are you sure you want to rename 'rep' to 'rep_v2' ?"}, user.Click(user.Main.Btn_Append, "Yes"))
+            Assert.Equal({"Are you sure you want to rename 'report.html' to 'report_v2.html' ?"}, user.Click(user.Main.Btn_Append, "Yes"))
             Assert.Equal({"Are you sure you want to rename 'report.txt' to 'report_v2.txt' ?"}, user.Click(user.Main.Btn_Append, "Yes"))
-            Assert.Equal({"report_v2.txt"}, User.NamesIn(folder))
+            Assert.Equal({"rep_v2", "report_v2.html", "report_v2.txt"}, User.NamesIn(folder))
         End Using
     End Sub
 
     <Fact>
     Public Sub AppendAllAppendsEveryMatchAndWritesTheLog()
-        Dim folder = User.MakeFolder("a1.txt", "a2.doc", "b.txt")
+        Dim folder = User.MakeFolder("a", "a1.txt", "a2.html", "b.txt")
         Using user As New User()
             user.Find(folder, "a")
             UseMode(user, "_v2", prefixAppend:=True)
             Dim shown = user.Click(user.Main.Btn_AppendALL, "Yes")
             Assert.Equal("Are you sure you want to append ALL files with 'a' in the filename ?", shown(0))
-            Assert.StartsWith("2 file(s) were renamed.", shown(1))
-            Assert.Equal({"a1_v2.txt", "a2_v2.doc", "b.txt"}, User.NamesIn(folder).Where(Function(n) Not n.EndsWith(".rtf")))
+            Assert.StartsWith("3 file(s) were renamed.", shown(1))
+            Assert.Equal({"a1_v2.txt", "a2_v2.html", "a_v2", "b.txt"}, User.NamesIn(folder).Where(Function(n) Not n.EndsWith(".rtf")))
             Assert.Contains("Append operation started", User.Log(folder))
         End Using
     End Sub
