@@ -205,11 +205,12 @@ L0:
             TreeView1.SelectedNode = TreeView1.SelectedNode.NextVisibleNode
 
             ' A node without children is a file or an empty folder, so the search carries on
-            ' through the nodes after it in display order. Any of those that has children is
-            ' searched through its child collection by recursion.
+            ' through the nodes after it in display order, in this one loop so that a long walk
+            ' does not deepen the stack. A node that has children is stepped over; its children
+            ' follow it in display order when it is expanded.
             Do Until NodeFound = True
                 If TreeView1.SelectedNode.Nodes.Count > 0 Then
-                    NextNodeSearch(TreeView1.SelectedNode, SearchStr)
+                    TreeView1.SelectedNode = TreeView1.SelectedNode.NextVisibleNode
                 Else
                     'Test to see if right node
                     If InStr(TreeView1.SelectedNode.Text, SearchStr, SrchType) Then

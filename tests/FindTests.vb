@@ -127,6 +127,21 @@ Public Class FindTests
     End Sub
 
     <Fact>
+    Public Sub FindNextWalksPastThousandsOfFoldersToTheNextMatch()
+        Dim names As New List(Of String) From {"a/", "a/k1.txt", "z/", "z/k2.txt"}
+        For i = 1 To 3000
+            names.AddRange({"b" & i & "/", "b" & i & "/n.txt"})
+        Next
+        Dim folder = User.MakeFolder(names.ToArray())
+        Using user As New User()
+            user.Ui(Sub() user.Main.RBtn_Subfolders.PerformClick())
+            user.Find(folder, "k")
+            Assert.Empty(user.Click(user.Main.Btn_FindNext))
+            Assert.Equal("k2.txt", user.Main.TreeView1.SelectedNode.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub FindNextSaysNoMoreFilesOnceNothingMatches()
         Dim folder = User.MakeFolder("a.txt", "b.txt")
         Using user As New User()

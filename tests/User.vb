@@ -16,7 +16,8 @@ Public Class User
     Public ReadOnly FirstCountdown As String
 
     Public Sub New()
-        Program = New Thread(Sub() GetType(Form1).Assembly.EntryPoint.Invoke(Nothing, New Object() {New String() {}}))
+        ' The program's thread gets 1 MB of stack, as a Windows program's main thread has.
+        Program = New Thread(Sub() GetType(Form1).Assembly.EntryPoint.Invoke(Nothing, New Object() {New String() {}}), 1024 * 1024)
         Program.IsBackground = True
         Program.Start()
         WaitFor(Function() Open(Of Form3)())
