@@ -374,8 +374,9 @@ L2:
             NewDate = "Date '" & Microsoft.VisualBasic.Year(Microsoft.VisualBasic.Today) & Microsoft.VisualBasic.Month(Microsoft.VisualBasic.Today) & Microsoft.VisualBasic.Day(Microsoft.VisualBasic.Today) & "' Time '" & Replace(Microsoft.VisualBasic.TimeOfDay, ":", "-") & "'"
         End If
         ' The log is written into the folder typed in Txt_Path, adding a separator only when the
-        ' path has no trailing '\'.
-        If Microsoft.VisualBasic.Right(Txt_Path.Text, 1) = "\" Then
+        ' path has no trailing '\'. An empty path leaves the bare name, so the log goes into the
+        ' current directory, which is the folder that Find searched.
+        If Microsoft.VisualBasic.Right(Txt_Path.Text, 1) = "\" Or Txt_Path.Text = "" Then
             strLogFileName = Txt_Path.Text & "File - Find N Replace Log (" & NewDate & ").rtf"
         Else
             strLogFileName = Txt_Path.Text & "\File - Find N Replace Log (" & NewDate & ").rtf"
@@ -521,7 +522,7 @@ L2:
         Else
             NewDate = "Date '" & Microsoft.VisualBasic.Year(Microsoft.VisualBasic.Today) & Microsoft.VisualBasic.Month(Microsoft.VisualBasic.Today) & Microsoft.VisualBasic.Day(Microsoft.VisualBasic.Today) & "' Time '" & Replace(Microsoft.VisualBasic.TimeOfDay, ":", "-") & "'"
         End If
-        If Microsoft.VisualBasic.Right(Txt_Path.Text, 1) = "\" Then
+        If Microsoft.VisualBasic.Right(Txt_Path.Text, 1) = "\" Or Txt_Path.Text = "" Then
             strLogFileName = Txt_Path.Text & "File - Find N Replace Log (" & NewDate & ").rtf"
         Else
             strLogFileName = Txt_Path.Text & "\File - Find N Replace Log (" & NewDate & ").rtf"
@@ -659,7 +660,7 @@ L2:
         Else
             NewDate = "Date '" & Microsoft.VisualBasic.Year(Microsoft.VisualBasic.Today) & Microsoft.VisualBasic.Month(Microsoft.VisualBasic.Today) & Microsoft.VisualBasic.Day(Microsoft.VisualBasic.Today) & "' Time '" & Replace(Microsoft.VisualBasic.TimeOfDay, ":", "-") & "'"
         End If
-        If Microsoft.VisualBasic.Right(Txt_Path.Text, 1) = "\" Then
+        If Microsoft.VisualBasic.Right(Txt_Path.Text, 1) = "\" Or Txt_Path.Text = "" Then
             strLogFileName = Txt_Path.Text & "File - Find N Replace Log (" & NewDate & ").rtf"
         Else
             strLogFileName = Txt_Path.Text & "\File - Find N Replace Log (" & NewDate & ").rtf"
