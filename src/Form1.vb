@@ -394,9 +394,11 @@ L2:
         If MsgBox("Are you sure you want to rename ALL files with '" & Combo_Find.Text & "' in the filename ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Please Confirm...") = vbYes Then
             Dim RtnValue As Boolean
             Me.Cursor = Cursors.WaitCursor
-            ' Starts at the match left selected by the last Find or Find Next and renames each
-            ' later match without asking. It ends when NextNodeStart finds no more. Renamed nodes
-            ' keep their place in the tree, so the search continues after them.
+            ' Starts at the match left selected by the last Find or Find Next, or at the next match
+            ' after a node that the user selected and that does not match, and renames each later
+            ' match without asking. It ends when NextNodeStart finds no more. Renamed nodes keep
+            ' their place in the tree, so the search continues after them.
+            If InStr(TreeView1.SelectedNode.Text, Combo_Find.Text, SrchType) = 0 Then NextNodeStart()
             Do While NodeFound = True
                 strOriginalFilePath = RootNodeRealPath & TreeView1.SelectedNode.FullPath
                 If InStr(3, strOriginalFilePath, ":\") Then
@@ -536,6 +538,7 @@ L2:
             Dim RtnValue As Boolean
             Me.Cursor = Cursors.WaitCursor
             ' Every later match is prefixed, and the find text stays in the name.
+            If InStr(TreeView1.SelectedNode.Text, Combo_Find.Text, SrchType) = 0 Then NextNodeStart()
             Do While NodeFound = True
                 strOriginalFilePath = RootNodeRealPath & TreeView1.SelectedNode.FullPath
                 If InStr(3, strOriginalFilePath, ":\") Then
@@ -674,6 +677,7 @@ L2:
             Dim RtnValue As Boolean
             Dim strOriginalNodeNameWithoutExtension As String
             Me.Cursor = Cursors.WaitCursor
+            If InStr(TreeView1.SelectedNode.Text, Combo_Find.Text, SrchType) = 0 Then NextNodeStart()
             Do While NodeFound = True
                 strOriginalFilePath = RootNodeRealPath & TreeView1.SelectedNode.FullPath
                 If InStr(3, strOriginalFilePath, ":\") Then

@@ -139,6 +139,12 @@ Public Class RenameTests
             Assert.StartsWith("3 file(s) were renamed.", shown(1))
             Assert.Equal({"a1_v2.txt", "a2_v2.html", "a_v2", "b.txt"}, User.NamesIn(folder).Where(Function(n) Not n.EndsWith(".rtf")))
             Assert.Contains("Append operation started", User.Log(folder))
+            ' A file that does not match, selected by hand after Find, is left as it is.
+            Dim picked = User.MakeFolder("b.txt", "c.txt")
+            user.Find(picked, "c")
+            user.Ui(Sub() user.Main.TreeView1.SelectedNode = user.Main.TreeView1.Nodes(0).Nodes(0))
+            Assert.StartsWith("1 file(s) were renamed.", user.Click(user.Main.Btn_AppendALL, "Yes")(1))
+            Assert.Equal({"b.txt", "c_v2.txt"}, User.NamesIn(picked).Where(Function(n) Not n.EndsWith(".rtf")))
         End Using
     End Sub
 
