@@ -206,11 +206,19 @@ L0:
 
             ' A node without children is a file or an empty folder, so the search carries on
             ' through the nodes after it in display order, in this one loop so that a long walk
-            ' does not deepen the stack. A node that has children is stepped over; its children
-            ' follow it in display order when it is expanded.
+            ' does not deepen the stack. For a node that has children, its first child, that
+            ' child's first child and so on are tested; the walk then goes on after the node.
             Do Until NodeFound = True
                 If TreeView1.SelectedNode.Nodes.Count > 0 Then
-                    TreeView1.SelectedNode = TreeView1.SelectedNode.NextVisibleNode
+                    Dim first_node As TreeNode = TreeView1.SelectedNode
+                    Do While first_node.Nodes.Count > 0 And NodeFound = False
+                        first_node = first_node.Nodes(0)
+                        If InStr(first_node.Text, SearchStr, SrchType) Then
+                            TreeView1.SelectedNode = first_node
+                            NodeFound = True
+                        End If
+                    Loop
+                    If NodeFound = False Then TreeView1.SelectedNode = TreeView1.SelectedNode.NextVisibleNode
                 Else
                     'Test to see if right node
                     If InStr(TreeView1.SelectedNode.Text, SearchStr, SrchType) Then

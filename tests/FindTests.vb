@@ -128,7 +128,7 @@ Public Class FindTests
 
     <Fact>
     Public Sub FindNextWalksPastThousandsOfFoldersToTheNextMatch()
-        Dim names As New List(Of String) From {"a/", "a/k1.txt", "z/", "z/k2.txt"}
+        Dim names As New List(Of String) From {"a/", "a/k1.txt", "c/", "c/k_dir/", "c/k_dir/n.txt", "z/", "z/k2.txt"}
         For i = 1 To 3000
             names.AddRange({"b" & i & "/", "b" & i & "/n.txt"})
         Next
@@ -136,6 +136,8 @@ Public Class FindTests
         Using user As New User()
             user.Ui(Sub() user.Main.RBtn_Subfolders.PerformClick())
             user.Find(folder, "k")
+            Assert.Empty(user.Click(user.Main.Btn_FindNext))
+            Assert.Equal("k_dir", user.Main.TreeView1.SelectedNode.Text)
             Assert.Empty(user.Click(user.Main.Btn_FindNext))
             Assert.Equal("k2.txt", user.Main.TreeView1.SelectedNode.Text)
         End Using
