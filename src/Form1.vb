@@ -310,9 +310,9 @@ L1:
             If NodeFound = False Then Exit Sub
 
             If Chk_MatchCase.Checked = True Then
-                SrchType = 0
+                SrchType = CompareMethod.Binary
             Else
-                SrchType = 1
+                SrchType = CompareMethod.Text
             End If
 
             ' The parent path plus the node's FullPath gives the real file path. Example:
@@ -391,9 +391,9 @@ L2:
         End If
 
         If Chk_MatchCase.Checked = True Then
-            SrchType = 0
+            SrchType = CompareMethod.Binary
         Else
-            SrchType = 1
+            SrchType = CompareMethod.Text
         End If
         TotalRenamed = 0
         TotalNotRenamed = 0
@@ -793,12 +793,11 @@ L1:
         PopulateList()
         TreeView1.EndUpdate()
 
-        ' 0 is CompareMethod.Binary (case-sensitive) and 1 is CompareMethod.Text
-        ' (case-insensitive). It must be set before FindAllNodes uses it.
+        ' SrchType must be set before FindAllNodes uses it.
         If Chk_MatchCase.Checked = True Then
-            SrchType = 0
+            SrchType = CompareMethod.Binary
         Else
-            SrchType = 1
+            SrchType = CompareMethod.Text
         End If
         ' Only the root's children are tested, so the searched folder's own name never counts as a
         ' match. The root is then selected so that NextNodeStart moves to the first match below
@@ -843,9 +842,9 @@ L1:
         On Error GoTo L1
 
         If Chk_MatchCase.Checked = True Then
-            SrchType = 0
+            SrchType = CompareMethod.Binary
         Else
-            SrchType = 1
+            SrchType = CompareMethod.Text
         End If
 
         Me.Cursor = Cursors.WaitCursor
