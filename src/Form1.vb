@@ -435,7 +435,7 @@ L2:
             RTB_Log.Visible = True
             RTB_Log.SaveFile(strLogFileName, RichTextBoxStreamType.RichNoOleObjs)
             RTB_Log.Visible = False
-            MsgBox(TotalRenamed & " file(s) were renamed." & vbCrLf & TotalNotRenamed & " file(s) were not renamed due to errors." & vbCrLf & vbCrLf & "Refer to log file '" & strLogFileName & "' for more details." & Chr(9), MsgBoxStyle.Information, "Summary...")
+            MsgBox(TotalRenamed & " file(s) were renamed." & vbCrLf & TotalNotRenamed & " file(s) were not renamed due to errors." & vbCrLf & vbCrLf & "Refer to log file '" & strLogFileName & "' for more details." & vbTab, MsgBoxStyle.Information, "Summary...")
             Btn_FindNext.Enabled = False
             Btn_Replace.Enabled = False
             Btn_ReplaceAll.Enabled = False
@@ -574,7 +574,7 @@ L2:
             RTB_Log.Visible = True
             RTB_Log.SaveFile(strLogFileName, RichTextBoxStreamType.RichNoOleObjs)
             RTB_Log.Visible = False
-            MsgBox(TotalRenamed & " file(s) were renamed." & vbCrLf & TotalNotRenamed & " file(s) were not renamed due to errors." & vbCrLf & vbCrLf & "Refer to log file '" & strLogFileName & "' for more details." & Chr(9), MsgBoxStyle.Information, "Summary...")
+            MsgBox(TotalRenamed & " file(s) were renamed." & vbCrLf & TotalNotRenamed & " file(s) were not renamed due to errors." & vbCrLf & vbCrLf & "Refer to log file '" & strLogFileName & "' for more details." & vbTab, MsgBoxStyle.Information, "Summary...")
             Btn_FindNext.Enabled = False
             Btn_Replace.Enabled = False
             Btn_ReplaceAll.Enabled = False
@@ -716,7 +716,7 @@ L2:
             RTB_Log.Visible = True
             RTB_Log.SaveFile(strLogFileName, RichTextBoxStreamType.RichNoOleObjs)
             RTB_Log.Visible = False
-            MsgBox(TotalRenamed & " file(s) were renamed." & vbCrLf & TotalNotRenamed & " file(s) were not renamed due to errors." & vbCrLf & vbCrLf & "Refer to log file '" & strLogFileName & "' for more details." & Chr(9), MsgBoxStyle.Information, "Summary...")
+            MsgBox(TotalRenamed & " file(s) were renamed." & vbCrLf & TotalNotRenamed & " file(s) were not renamed due to errors." & vbCrLf & vbCrLf & "Refer to log file '" & strLogFileName & "' for more details." & vbTab, MsgBoxStyle.Information, "Summary...")
             Btn_FindNext.Enabled = False
             Btn_Replace.Enabled = False
             Btn_ReplaceAll.Enabled = False
