@@ -38,7 +38,7 @@ Public Class Form1
 
         TreeView1.ImageList = ImageList1
         Dim objFSO, objFolder As Object
-        Dim NewChildFodlerNode As TreeNode
+        Dim RootNode As TreeNode
         Dim BlnIsRoot As Boolean = False
         Dim StrStartDir As String = Txt_Path.Text
 
@@ -63,7 +63,7 @@ Public Class Form1
         If BlnIsRoot Then
             objFolder = objFSO.GetFolder(StrStartDir & ":")
             RootNodeRealPath = StrStartDir & ":\"
-            NewChildFodlerNode = TreeView1.Nodes.Add(RootNodeRealPath)
+            RootNode = TreeView1.Nodes.Add(RootNodeRealPath)
         Else
             objFolder = objFSO.GetFolder(StrStartDir)
             ' RootNodeRealPath becomes the parent of the searched folder: the folder name, its last
@@ -71,13 +71,13 @@ Public Class Form1
             ' Example: 'C:\Docs\Photos' gives 'C:\Docs\' and a root node 'Photos'. The texts are
             ' reversed so that Replace's first occurrence is that last one.
             RootNodeRealPath = StrReverse(Replace(StrReverse(StrStartDir), StrReverse(objFolder.name), "", 1, 1, CompareMethod.Text))
-            NewChildFodlerNode = TreeView1.Nodes.Add(objFolder.name)
+            RootNode = TreeView1.Nodes.Add(objFolder.name)
         End If
         ' ImageIndex encodes the node kind: 0 root, 1 folder, 2 file (3 while a file is selected).
         ' The single rename routines recognise files only by ImageIndex 2, and FindAllNodes leaves
         ' ImageIndex 1 nodes uncoloured.
-        NewChildFodlerNode.SelectedImageIndex = 0
-        NewChildFodlerNode.ImageIndex = 0
+        RootNode.SelectedImageIndex = 0
+        RootNode.ImageIndex = 0
 
         If BlnIsRoot = True Then
             If RBtn_Subfolders.Checked = True Then
@@ -88,7 +88,7 @@ Public Class Form1
                     ' otherwise let clicks run during a long scan.
                     FormLockDown(True)
                     Me.Cursor = Cursors.WaitCursor
-                    ListFileInfo(NewChildFodlerNode, StrStartDir & ":\")
+                    ListFileInfo(RootNode, StrStartDir & ":\")
                 Else
                     MsgBox("Operation Cancelled", MsgBoxStyle.Exclamation, "Cancelled")
                 End If
@@ -96,13 +96,13 @@ Public Class Form1
                 'List the contents of the root folder only
                 'Populate files and folders
                 Me.Cursor = Cursors.WaitCursor
-                ListFileInfo(NewChildFodlerNode, StrStartDir & ":\")
+                ListFileInfo(RootNode, StrStartDir & ":\")
             End If
         Else
             'List CONTENTS of the folder selected
             'Populate files and folders
             Me.Cursor = Cursors.WaitCursor
-            ListFileInfo(NewChildFodlerNode, StrStartDir)
+            ListFileInfo(RootNode, StrStartDir)
         End If
 L0:
         ' This runs on every exit, errors included, and enables every control, the action buttons
