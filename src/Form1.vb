@@ -1101,31 +1101,31 @@ L1:
 
     End Sub
     ''' <summary>
-    ''' Inverted flag: True disables the listed controls and False enables them.
+    ''' True locks the form, disabling the listed controls, and False enables them.
     ''' </summary>
-    Private Function FormLockDown(ByVal LockedTest As Boolean)
-        Dim Locked As Boolean
-        If LockedTest = True Then
-            Locked = False
+    Private Function FormLockDown(ByVal Locked As Boolean)
+        Dim Unlocked As Boolean
+        If Locked = True Then
+            Unlocked = False
         Else
-            Locked = True
+            Unlocked = True
         End If
-        Txt_Path.Enabled = Locked
-        Btn_About.Enabled = Locked
-        Btn_Append.Enabled = Locked
-        Btn_AppendALL.Enabled = Locked
-        Btn_Close.Enabled = Locked
-        Btn_Find.Enabled = Locked
-        Btn_FindNext.Enabled = Locked
-        Btn_Replace.Enabled = Locked
-        Btn_ReplaceAll.Enabled = Locked
-        Btn_SelectPath.Enabled = Locked
-        RBtn_CurrentFolder.Enabled = Locked
-        RBtn_FindReplace.Enabled = Locked
-        RBtn_PrefixAppend.Enabled = Locked
-        RBtn_Subfolders.Enabled = Locked
-        Chk_MatchCase.Enabled = Locked
-        Combo_Find.Enabled = Locked
-        Combo_Replace.Enabled = Locked
+        Txt_Path.Enabled = Unlocked
+        Btn_About.Enabled = Unlocked
+        Btn_Append.Enabled = Unlocked
+        Btn_AppendALL.Enabled = Unlocked
+        Btn_Close.Enabled = Unlocked
+        Btn_Find.Enabled = Unlocked
+        Btn_FindNext.Enabled = Unlocked
+        Btn_Replace.Enabled = Unlocked
+        Btn_ReplaceAll.Enabled = Unlocked
+        Btn_SelectPath.Enabled = Unlocked
+        RBtn_CurrentFolder.Enabled = Unlocked
+        RBtn_FindReplace.Enabled = Unlocked
+        RBtn_PrefixAppend.Enabled = Unlocked
+        RBtn_Subfolders.Enabled = Unlocked
+        Chk_MatchCase.Enabled = Unlocked
+        Combo_Find.Enabled = Unlocked
+        Combo_Replace.Enabled = Unlocked
     End Function
 End Class
