@@ -34,7 +34,7 @@ Public Class Form1
 
     Private Function PopulateList()
         'Add all files that meet requirements
-        On Error GoTo L1
+        On Error GoTo ErrorHandler
 
         TreeView1.ImageList = ImageList1
         Dim objFSO, objFolder As Object
@@ -104,15 +104,15 @@ Public Class Form1
             Me.Cursor = Cursors.WaitCursor
             ListFileInfo(RootNode, StrStartDir)
         End If
-L0:
+Finish:
         ' This runs on every exit, errors included, and enables every control, the action buttons
         ' too. Btn_Find_Click sets those again from the search result.
         FormLockDown(False)
         Me.Cursor = Cursors.Default
         Exit Function
-L1:
+ErrorHandler:
         MsgBox("An Error occurred: " & vbCrLf & Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.OKOnly, "Error: " & Err.Number)
-        Resume L0
+        Resume Finish
     End Function
     ''' <summary>
     ''' Adds the subfolders, then the files, of strLocation under parent_node, descending only when
@@ -125,7 +125,7 @@ L1:
         Dim objFSO, objFolder As Object, objSubFolder, objFile As Object
         Dim NewChildFolderNode As TreeNode, NewChildFileNode As TreeNode
 
-        On Error GoTo L2
+        On Error GoTo ErrorHandler
         objFSO = CreateObject("Scripting.FileSystemObject")
         objFolder = objFSO.GetFolder(strLocation)
 
@@ -145,11 +145,11 @@ L1:
             NewChildFileNode.SelectedImageIndex = 3
             System.Windows.Forms.Application.DoEvents()
         Next
-L0:
+Finish:
         Exit Function
-L2:
+ErrorHandler:
         MsgBox("An Error occurred: " & vbCrLf & Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.OKOnly, "Error: " & Err.Number)
-        Resume L0
+        Resume Finish
     End Function
     ''' <summary>
     ''' Resets NodeFound and searches from the selected node onward. Focus and cursor are restored
@@ -157,13 +157,13 @@ L2:
     ''' </summary>
     Private Function NextNodeStart()
         ' Reaching the end of the tree leaves SelectedNode as Nothing inside NextNodeSearch, and
-        ' the error this raises jumps straight to L0 with NodeFound still False. Callers read that
-        ' False as "no further match", so this handler is what ends every Find Next and every
+        ' the error this raises jumps straight to Finish with NodeFound still False. Callers read
+        ' that False as "no further match", so this handler is what ends every Find Next and every
         ' batch loop.
-        On Error GoTo L0
+        On Error GoTo Finish
         NodeFound = False
         NextNodeSearch(TreeView1.SelectedNode, Combo_Find.Text)
-L0:
+Finish:
         If NodeFound = True Then
             TreeView1.SelectedNode.TreeView.Focus()
             Me.Cursor = Cursors.Default
@@ -187,13 +187,13 @@ L0:
                 ' Once a deeper call has found a match, the remaining siblings at every level are
                 ' skipped so that first match stays selected.
                 If NodeFound = True Then
-                    GoTo L0
+                    GoTo Finish
                 End If
 
                 If InStr(new_node.Text, SearchStr, SrchType) Then
                     TreeView1.SelectedNode = new_node
                     NodeFound = True
-                    GoTo L0
+                    GoTo Finish
                 End If
 
                 If NodeFound = False Then
@@ -230,7 +230,7 @@ L0:
                 End If
             Loop
         End If
-L0:
+Finish:
     End Function
     ''' <summary>
     ''' Walks the whole tree. Matching nodes are expanded with all their descendants, and
@@ -260,7 +260,7 @@ L0:
     ''' unchanged, the reason goes to RenameError and the log, and False is returned.
     ''' </summary>
     Private Function RenameFile(ByVal OriginalFilename As String, ByVal Newfilename As String) As Boolean
-        On Error GoTo L1
+        On Error GoTo ErrorHandler
         RenameError = ""
         Dim objFSO As Object
         Dim objFile As Object
@@ -274,17 +274,17 @@ L0:
         ' RTB_Log is a hidden control used as the log buffer; the batch routines save it as an
         ' .rtf file.
         RTB_Log.Text = RTB_Log.Text & vbCrLf & "File '" & OriginalFilename & "' Was renamed '" & Newfilename & "'"
-L0:
+Finish:
         Exit Function
-L1:
+ErrorHandler:
         RenameFile = False
         RenameError = Err.Description
         RTB_Log.Text = RTB_Log.Text & vbCrLf & "File '" & OriginalFilename & "' Failed! (" & Err.Description & ")"
         Err.Clear()
-        Resume L0
+        Resume Finish
     End Function
     Private Sub ReplaceSingle()
-        On Error GoTo L2
+        On Error GoTo ErrorHandler
         'Replace nodes that meet the search criteria
         Dim strOriginalFilename, strNewFileName As String
 
@@ -304,7 +304,7 @@ L1:
                 NextNodeStart()
                 If NodeFound = False Then
                     MsgBox("Cannot rename folders - please select a FILE!", MsgBoxStyle.Information, "Select a file first!")
-                    GoTo L1
+                    GoTo Finish
                 End If
             Loop
             If NodeFound = False Then Exit Sub
@@ -331,7 +331,7 @@ L1:
 
             If InStr(strOriginalNodeName, Combo_Find.Text, SrchType) = 0 Then
                 MsgBox("Selected file does not contain the search string - please select another file!", MsgBoxStyle.Exclamation, "Invalid file selected!")
-                GoTo L1
+                GoTo Finish
             End If
             strOriginalFilename = Replace(strOriginalFilePath, Combo_Find.Text, Combo_Replace.Text, 1, 1, SrchType)
             ' Count 1 replaces only the first occurrence. Example, case-insensitive: 'Aa_a.txt'
@@ -362,14 +362,14 @@ L1:
             TreeView1.SelectedNode.TreeView.Focus()
         End If
 
-L1:
+Finish:
         Exit Sub
-L2:
+ErrorHandler:
         MsgBox("An Error occurred: " & vbCrLf & Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.OKOnly, "Error: " & Err.Number)
-        Resume L1
+        Resume Finish
     End Sub
     Private Sub ReplaceALL()
-        On Error GoTo L1
+        On Error GoTo ErrorHandler
         Dim strLogFileName, NewDate, strOriginalFilename, strNewFileName, strOriginalFilePath, strOriginalNodeName As String
         'Replace nodes that meet the search criteria
 
@@ -447,19 +447,19 @@ L2:
             TreeView1.SelectedNode = TreeView1.Nodes.Item(0)
         End If
         TreeView1.SelectedNode.TreeView.Focus()
-L0:
+Finish:
         Exit Sub
-L1:
+ErrorHandler:
         MsgBox(Err.Description, MsgBoxStyle.Critical, "Fatal error.")
         Err.Clear()
-        Resume L0
+        Resume Finish
     End Sub
     ''' <summary>
     ''' Same flow as ReplaceSingle, but puts Combo_Replace.Text in front of the name. SrchType is
     ''' not set here, so the match test uses whatever the last Find or Find Next set.
     ''' </summary>
     Private Sub PrefixSingle()
-        On Error GoTo L2
+        On Error GoTo ErrorHandler
         'Replace nodes that meet the search criteria
         Dim strNewFileName As String
 
@@ -475,7 +475,7 @@ L1:
                 NextNodeStart()
                 If NodeFound = False Then
                     MsgBox("Cannot rename folders - please select a FILE!", MsgBoxStyle.Information, "Select a file first!")
-                    GoTo L1
+                    GoTo Finish
                 End If
             Loop
             If NodeFound = False Then Exit Sub
@@ -489,7 +489,7 @@ L1:
 
             If InStr(strOriginalNodeName, Combo_Find.Text, SrchType) = 0 Then
                 MsgBox("Selected file does not contain the search string - please select another file!", MsgBoxStyle.Exclamation, "Invalid file selected!")
-                GoTo L1
+                GoTo Finish
             End If
 
             ' Example: 'report.txt' prefixed with 'old_' becomes 'old_report.txt'.
@@ -515,14 +515,14 @@ L1:
             TreeView1.SelectedNode.TreeView.Focus()
         End If
 
-L1:
+Finish:
         Exit Sub
-L2:
+ErrorHandler:
         MsgBox("An Error occurred: " & vbCrLf & Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.OKOnly, "Error: " & Err.Number)
-        Resume L1
+        Resume Finish
     End Sub
     Private Sub PrefixALL()
-        On Error GoTo L1
+        On Error GoTo ErrorHandler
         Dim strLogFileName, NewDate, strNewFileName, strOriginalFilePath, strOriginalNodeName As String
         'Prefix nodes that meet the search criteria
 
@@ -586,16 +586,16 @@ L2:
             TreeView1.SelectedNode = TreeView1.Nodes.Item(0)
         End If
         TreeView1.SelectedNode.TreeView.Focus()
-L0:
+Finish:
         Exit Sub
-L1:
+ErrorHandler:
         MsgBox(Err.Description, MsgBoxStyle.Critical, "Fatal error.")
         Err.Clear()
-        Resume L0
+        Resume Finish
     End Sub
     Private Sub AppendSingle()
         'Append a string before the extension
-        On Error GoTo L2
+        On Error GoTo ErrorHandler
         Dim strOriginalExtension As String
         Dim strNewFileName As String
 
@@ -611,7 +611,7 @@ L1:
                 NextNodeStart()
                 If NodeFound = False Then
                     MsgBox("Cannot rename folders - please select a FILE!", MsgBoxStyle.Information, "Select a file first!")
-                    GoTo L1
+                    GoTo Finish
                 End If
             Loop
             If NodeFound = False Then Exit Sub
@@ -630,7 +630,7 @@ L1:
 
             If InStr(strOriginalNodeName, Combo_Find.Text, SrchType) = 0 Then
                 MsgBox("Selected file does not contain the search string - please select another file!", MsgBoxStyle.Exclamation, "Invalid file selected!")
-                GoTo L1
+                GoTo Finish
             End If
 
             strNewFileName = strOriginalNodeNameWithoutExtension & Combo_Replace.Text & strOriginalExtension
@@ -653,14 +653,14 @@ L1:
             TreeView1.SelectedNode.TreeView.Focus()
         End If
 
-L1:
+Finish:
         Exit Sub
-L2:
+ErrorHandler:
         MsgBox("An Error occurred: " & vbCrLf & Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.OKOnly, "Error: " & Err.Number)
-        Resume L1
+        Resume Finish
     End Sub
     Private Sub AppendALL()
-        On Error GoTo L1
+        On Error GoTo ErrorHandler
         Dim strOriginalExtension As String
         Dim strLogFileName, NewDate, strNewFileName, strOriginalFilePath, strOriginalNodeName As String
         'Append nodes that meet the search criteria
@@ -728,12 +728,12 @@ L2:
             TreeView1.SelectedNode = TreeView1.Nodes.Item(0)
         End If
         TreeView1.SelectedNode.TreeView.Focus()
-L0:
+Finish:
         Exit Sub
-L1:
+ErrorHandler:
         MsgBox(Err.Description, MsgBoxStyle.Critical, "Fatal error.")
         Err.Clear()
-        Resume L0
+        Resume Finish
     End Sub
     ''' <summary>
     ''' Seeds the dialog with the typed path so browsing starts there.
@@ -758,24 +758,24 @@ L1:
 
     Private Sub Btn_Find_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Find.Click
         'Search the treeview for the first instance of the text in the FIND field.
-        On Error GoTo L1
+        On Error GoTo ErrorHandler
 
         If Microsoft.VisualBasic.Left(Txt_Path.Text, 1) = "\" Then
             MsgBox("Invalid Directory - please select another folder", MsgBoxStyle.Information)
             Txt_Path.Text = ""
-            GoTo L0
+            GoTo Finish
         End If
 
         If Microsoft.VisualBasic.Len(Combo_Find.Text) = 0 Then
             MsgBox("You have not entered a search criteria", MsgBoxStyle.Exclamation, "No Search Parameters")
-            GoTo L0
+            GoTo Finish
         End If
 
         ' Matching is a plain InStr substring test, so '*' would only ever match a literal
         ' asterisk.
         If InStr(Combo_Find.Text, "*") Then
             MsgBox("Wilcard characters ('*') cannot be used - maybe in the future!", MsgBoxStyle.Information, "Sorry but...")
-            GoTo L0
+            GoTo Finish
         End If
 
         ' The history keeps at most five distinct entries; adding a sixth drops the oldest, at
@@ -829,17 +829,17 @@ L1:
         Me.Cursor = Cursors.Default
         TreeView1.SelectedNode.TreeView.Focus()
 
-L0:
+Finish:
         Exit Sub
 
-L1:
+ErrorHandler:
         MsgBox("An Error occurred: " & vbCrLf & Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.OKOnly, "Error: " & Err.Number)
-        Resume L0
+        Resume Finish
     End Sub
 
     Private Sub Btn_FindNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_FindNext.Click
         'Find next occurance of search phrase
-        On Error GoTo L1
+        On Error GoTo ErrorHandler
 
         If Chk_MatchCase.Checked = True Then
             SrchType = CompareMethod.Binary
@@ -861,17 +861,17 @@ L1:
         End If
         TreeView1.SelectedNode.TreeView.Focus()
         Me.Cursor = Cursors.Default
-L0:
+Finish:
         Exit Sub
 
-L1:
+ErrorHandler:
         MsgBox("An Error occurred: " & vbCrLf & Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.OKOnly, "Error: " & Err.Number)
-        Resume L0
+        Resume Finish
     End Sub
 
     Private Sub Btn_Replace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Replace.Click
         'Replace current selected node text and name
-        On Error GoTo L1
+        On Error GoTo ErrorHandler
 
         If Combo_Replace.Items.Contains(Combo_Replace.Text) = False Then
             Combo_Replace.Items.Add(Combo_Replace.Text)
@@ -887,16 +887,16 @@ L1:
         Else
             PrefixSingle()
         End If
-L0:
+Finish:
         Exit Sub
-L1:
+ErrorHandler:
         MsgBox("An Error occurred: " & vbCrLf & Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.OKOnly, "Error: " & Err.Number)
-        Resume L0
+        Resume Finish
     End Sub
 
     Private Sub Btn_ReplaceAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_ReplaceAll.Click
         'Rename all files found, by replacing or prefixing
-        On Error GoTo L1
+        On Error GoTo ErrorHandler
         If Combo_Replace.Items.Contains(Combo_Replace.Text) = False Then
             Combo_Replace.Items.Add(Combo_Replace.Text)
             If Combo_Replace.Items.Count > 5 Then
@@ -909,17 +909,17 @@ L1:
         Else
             PrefixALL()
         End If
-L0:
+Finish:
         Exit Sub
-L1:
+ErrorHandler:
         MsgBox(Err.Description, MsgBoxStyle.Critical, "Fatal error.")
         Err.Clear()
-        Resume L0
+        Resume Finish
     End Sub
 
     Private Sub Btn_Append_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Append.Click
         'Append to current selected node text and name
-        On Error GoTo L1
+        On Error GoTo ErrorHandler
 
         If Combo_Replace.Items.Contains(Combo_Replace.Text) = False Then
             Combo_Replace.Items.Add(Combo_Replace.Text)
@@ -928,17 +928,17 @@ L1:
             End If
         End If
         AppendSingle()
-L0:
+Finish:
         Exit Sub
-L1:
+ErrorHandler:
         MsgBox(Err.Description, MsgBoxStyle.Critical, "Fatal error.")
         Err.Clear()
-        Resume L0
+        Resume Finish
     End Sub
 
     Private Sub Btn_AppendALL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_AppendALL.Click
         'Append to all files found
-        On Error GoTo L1
+        On Error GoTo ErrorHandler
         If Combo_Replace.Items.Contains(Combo_Replace.Text) = False Then
             Combo_Replace.Items.Add(Combo_Replace.Text)
             If Combo_Replace.Items.Count > 5 Then
@@ -946,12 +946,12 @@ L1:
             End If
         End If
         AppendALL()
-L0:
+Finish:
         Exit Sub
-L1:
+ErrorHandler:
         MsgBox(Err.Description, MsgBoxStyle.Critical, "Fatal error.")
         Err.Clear()
-        Resume L0
+        Resume Finish
     End Sub
 
     ''' <summary>
