@@ -286,7 +286,7 @@ ErrorHandler:
     Private Sub ReplaceSingle()
         On Error GoTo ErrorHandler
         'Replace nodes that meet the search criteria
-        Dim strOriginalFilename, strNewFileName As String
+        Dim strNewFileName As String
 
         ' NodeFound False means the last search ended without a current match, so there is nothing
         ' to rename.
@@ -333,7 +333,6 @@ ErrorHandler:
                 MsgBox("Selected file does not contain the search string - please select another file!", MsgBoxStyle.Exclamation, "Invalid file selected!")
                 GoTo Finish
             End If
-            strOriginalFilename = Replace(strOriginalFilePath, Combo_Find.Text, Combo_Replace.Text, 1, 1, SrchType)
             ' Count 1 replaces only the first occurrence. Example, case-insensitive: 'Aa_a.txt'
             ' with find 'a' and replace 'b' gives 'ba_a.txt'.
             strNewFileName = Replace(strOriginalNodeName, Combo_Find.Text, Combo_Replace.Text, 1, 1, SrchType)
@@ -370,7 +369,7 @@ ErrorHandler:
     End Sub
     Private Sub ReplaceALL()
         On Error GoTo ErrorHandler
-        Dim strLogFileName, NewDate, strOriginalFilename, strNewFileName, strOriginalFilePath, strOriginalNodeName As String
+        Dim strLogFileName, NewDate, strNewFileName, strOriginalFilePath, strOriginalNodeName As String
         'Replace nodes that meet the search criteria
 
         Dim TotalRenamed, TotalNotRenamed, TotalSearched As Double
@@ -413,7 +412,6 @@ ErrorHandler:
                     strOriginalFilePath = RootNodeRealPath & Microsoft.VisualBasic.Right(TreeView1.SelectedNode.FullPath, Microsoft.VisualBasic.Len(TreeView1.SelectedNode.FullPath) - 4)
                 End If
                 strOriginalNodeName = TreeView1.SelectedNode.Text
-                strOriginalFilename = Replace(strOriginalFilePath, Combo_Find.Text, Combo_Replace.Text, 1, 1, SrchType)
                 strNewFileName = Replace(strOriginalNodeName, Combo_Find.Text, Combo_Replace.Text, 1, 1, SrchType)
 
                 ' A failed rename is counted and logged but does not stop the batch.
