@@ -54,8 +54,7 @@ Public Class form2
             Btn_Close.Text = "Wait (" & ContinueWait & ")..."
             ' Named colours format as "Color [Red]", so the label blinks between red and blue each
             ' second.
-            Dim comparer As Object = LBL_Donate.ForeColor.ToString
-            If comparer = "Color [Red]" Then
+            If LBL_Donate.ForeColor.ToString = "Color [Red]" Then
                 LBL_Donate.ForeColor = Color.MidnightBlue
             Else
                 LBL_Donate.ForeColor = Color.Red
